@@ -106,9 +106,9 @@ Public Class Mailsend
 
         '送信履歴設定に応じてラジオボタンをチェック
         If Log = "yes" Then
-            RadioButton1.Select()
+            RadioButton1.Checked = True
         ElseIf Log = "no" Then
-            RadioButton2.Select()
+            RadioButton2.Checked = True
         End If
 
         'フォーカス

@@ -1,0 +1,27 @@
+Imports System.IO
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The program keeps setting.ini, address.csv and sendlog.txt beside itself: each test starts
+''' with none of them, and the main window's default instance is let go after it.
+''' </summary>
+Public MustInherit Class ProgramFolder
+    Implements IDisposable
+
+    Protected ReadOnly Folder As String = AppDomain.CurrentDomain.BaseDirectory
+
+    Protected Sub New()
+        For Each name In {"setting.ini", "address.csv", "sendlog.txt"}
+            File.Delete(Path.Combine(Folder, name))
+        Next
+    End Sub
+
+    Protected Sub WriteLines(name As String, ParamArray lines As String())
+        File.WriteAllLines(Path.Combine(Folder, name), lines, System.Text.Encoding.Default)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        PCmail.My.Forms.Mailsend = Nothing
+    End Sub
+End Class

@@ -1,0 +1,14 @@
+Public Class StartTests
+    Inherits ProgramFolder
+
+    <Fact>
+    Public Sub MainWindowListsTheAddressBookAndShowsTheHistoryChoice()
+        WriteLines("address.csv", "太郎,taro@ezweb.ne.jp", "花子,hanako@docomo.ne.jp")
+        WriteLines("setting.ini", "[Default]", "Log=no")
+
+        Dim form = PCmail.My.Forms.Mailsend
+
+        Assert.Equal({"太郎", "花子"}, form.ComboBox1.Items.Cast(Of String)())
+        Assert.True(form.RadioButton2.Checked)
+    End Sub
+End Class
