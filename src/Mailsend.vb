@@ -313,7 +313,11 @@ Public Class Mailsend
                 smtp.Credentials = New NetworkCredential(SmtpUsr, SmtpPw)
             End If
 
-            smtp.ServicePoint.MaxIdleTime = 1000
+            Try
+                smtp.ServicePoint.MaxIdleTime = 1000
+            Catch ex As NotImplementedException
+                'Mono の SmtpClient には ServicePoint が無い
+            End Try
             smtp.Send(msg)  'メール送信
             StatusBar1.Panels(0).Text = ComboBox1.Text + "へ送信完了（" + SendTime + "）"
             msg.Dispose()
