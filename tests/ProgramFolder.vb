@@ -4,7 +4,7 @@ Imports System.IO
 
 ''' <summary>
 ''' The program keeps setting.ini, address.csv and sendlog.txt beside itself: each test starts
-''' with none of them, and the main window's default instance is let go after it.
+''' with none of them, and the program's windows are let go after it.
 ''' </summary>
 Public MustInherit Class ProgramFolder
     Implements IDisposable
@@ -22,6 +22,9 @@ Public MustInherit Class ProgramFolder
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        For Each form In Application.OpenForms.Cast(Of Form)().ToList()
+            form.Dispose()
+        Next
         PCmail.My.Forms.Mailsend = Nothing
     End Sub
 End Class

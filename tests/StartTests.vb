@@ -1,3 +1,5 @@
+Imports System.IO
+
 Public Class StartTests
     Inherits ProgramFolder
 
@@ -10,5 +12,21 @@ Public Class StartTests
 
         Assert.Equal({"太郎", "花子"}, form.ComboBox1.Items.Cast(Of String)())
         Assert.True(form.RadioButton2.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub HistoryChoiceIsWrittenAndShownAtTheNextStart()
+        PCmail.My.Forms.Mailsend.Show()
+        PCmail.My.Forms.Mailsend.RadioButton2.PerformClick()
+        Assert.Contains("Log=no", File.ReadAllLines(Path.Combine(Folder, "setting.ini")))
+        PCmail.My.Forms.Mailsend = Nothing
+
+        Assert.True(PCmail.My.Forms.Mailsend.RadioButton2.Checked)
+        PCmail.My.Forms.Mailsend.Show()
+        PCmail.My.Forms.Mailsend.RadioButton1.PerformClick()
+        Assert.Contains("Log=yes", File.ReadAllLines(Path.Combine(Folder, "setting.ini")))
+        PCmail.My.Forms.Mailsend = Nothing
+
+        Assert.True(PCmail.My.Forms.Mailsend.RadioButton1.Checked)
     End Sub
 End Class
