@@ -812,6 +812,7 @@ Public Class Mailsend
         TextEdit.Text = FrontStr + EmojiCode + BackStr
 
         TextEdit.SelectionStart = InsertPoint + 4
+        TextEdit.SelectionLength = 0    'Mono は Text を替えても選択の長さを残す
 
         'カーソル位置までスクロール
         TextEdit.ScrollToCaret()
