@@ -16,9 +16,7 @@ Public Class AccountTests
     ''' <summary>設定 > アカウント on the main window, as the program opens it.</summary>
     Private Function OpenAccount() As PCmail.Account
         WriteLines("setting.ini", Settings)
-        PCmail.My.Forms.Mailsend.Show()
-        PCmail.My.Forms.Mailsend.MenuItem6.PerformClick()
-        Return Application.OpenForms.OfType(Of PCmail.Account)().Single()
+        Return OpenFromMenu(Of PCmail.Account)(Function(window) window.MenuItem6)
     End Function
 
     Private Function SettingLines() As String()

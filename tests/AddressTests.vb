@@ -6,9 +6,7 @@ Public Class AddressTests
     ''' <summary>設定 > アドレス帳 on the main window, as the program opens it.</summary>
     Private Function OpenAddress() As PCmail.Address
         WriteLines("address.csv", "太郎,taro@example.com", "花子,hanako@example.com", "次郎,jiro@example.com")
-        PCmail.My.Forms.Mailsend.Show()
-        PCmail.My.Forms.Mailsend.MenuItem7.PerformClick()
-        Return Application.OpenForms.OfType(Of PCmail.Address)().Single()
+        Return OpenFromMenu(Of PCmail.Address)(Function(window) window.MenuItem7)
     End Function
 
     Private Shared Function Rows(book As PCmail.Address) As String()
@@ -83,8 +81,7 @@ Public Class AddressTests
         book.Button6.PerformClick()
         Assert.Equal("太郎,taro@example.com", File.ReadAllLines(Path.Combine(Folder, "address.csv"))(0))
 
-        PCmail.My.Forms.Mailsend.MenuItem7.PerformClick()
-        book = Application.OpenForms.OfType(Of PCmail.Address)().Single()
+        book = OpenFromMenu(Of PCmail.Address)(Function(window) window.MenuItem7)
         book.UserText.Text = "四郎"
         book.AddrText.Text = "shiro@example.com"
         book.Button1.PerformClick()

@@ -16,9 +16,7 @@ Public Class LogTests
     ''' <summary>ファイル > 履歴表示 on the main window, as the program opens it.</summary>
     Private Function OpenLog() As PCmail.Log
         WriteLines("sendlog.txt", Records)
-        PCmail.My.Forms.Mailsend.Show()
-        PCmail.My.Forms.Mailsend.MenuItem2.PerformClick()
-        Return Application.OpenForms.OfType(Of PCmail.Log)().Single()
+        Return OpenFromMenu(Of PCmail.Log)(Function(window) window.MenuItem2)
     End Function
 
     Private Function LogLines() As String()

@@ -21,6 +21,14 @@ Public MustInherit Class ProgramFolder
         File.WriteAllLines(Path.Combine(Folder, name), lines, System.Text.Encoding.Default)
     End Sub
 
+    ''' <summary>Clicks a menu item of the main window, as the program shows it, and gives the
+    ''' window that the click opened.</summary>
+    Protected Shared Function OpenFromMenu(Of T As Form)(item As Func(Of PCmail.Mailsend, MenuItem)) As T
+        PCmail.My.Forms.Mailsend.Show()
+        item(PCmail.My.Forms.Mailsend).PerformClick()
+        Return Application.OpenForms.OfType(Of T)().Single()
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each form In Application.OpenForms.Cast(Of Form)().ToList()
             form.Dispose()
