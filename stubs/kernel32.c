@@ -35,9 +35,10 @@ static char *slurp(const char *file)
 }
 
 /*
- * Finds key in section, past a UTF-8 byte order mark such as .NET's writers leave. On success *line and *end bracket the key's line (end at its newline or
- * the text's end) and the result is 1. Otherwise the result is 0 and *end is where a new key
- * line belongs: after the section's last non-blank line, or NULL when the section is missing.
+ * Finds key in section, past a UTF-8 byte order mark such as .NET's writers leave. On success
+ * *line and *end bracket the key's line (end at its newline or the text's end) and the result
+ * is 1. Otherwise the result is 0 and *end is where a new key line belongs: after the section's
+ * last non-blank line, or NULL when the section is missing.
  */
 static int find(char *text, const char *section, const char *key, char **line, char **end)
 {
