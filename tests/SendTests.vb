@@ -104,7 +104,6 @@ Public Class SendTests
             Dim form = MainWindow("")
             Assert.Equal("「設定」から「アカウント」を入力してください！", Send(form, "pc", "件名", "本文"))
             Assert.True(form.SendButton.Enabled)
-            form.Close()
             PCmail.My.Forms.Mailsend = Nothing
 
             form = MainWindow("me@example.com")
