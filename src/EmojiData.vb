@@ -344,7 +344,7 @@ Module EmojiData
         EmojiArray(29, 8) = &HB5
 
         EmojiArray(30, 0) = &H33
-        EmojiArray(30, 1) = &H32
+        EmojiArray(30, 1) = &H30
         EmojiArray(30, 2) = &HF6
         EmojiArray(30, 3) = &H85
         EmojiArray(30, 4) = &HF8

@@ -99,6 +99,14 @@ Public Class SendTests
     End Sub
 
     <Fact>
+    Public Sub EmojiCodesThirtyAndThirtyTwoGiveTheirOwnCharacters()
+        Using smtp As New LoopbackServer(25)
+            Assert.Null(Send(MainWindow("me@example.com"), "softbank", "件名", "&;30-&;32"))
+            Assert.Equal(ChrW(&HE043) & "-" & ChrW(&HE044), Encoding.UTF8.GetString(BodyBytes(smtp.Message())))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SendIsRefusedWithoutAccountRecipientOrBody()
         Using smtp As New LoopbackServer(25)
             Dim form = MainWindow("")
