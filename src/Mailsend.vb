@@ -183,7 +183,7 @@ Public Class Mailsend
                 ByteConvert_sjis(SubjectByteSjis, SubjectByte)
                 If Terminal = 1 Then
                     Dim HeaderFormat As String = "=?{0}?B?{1}?="
-                    Dim SubjectHeaderEncoded As String = String.Format(HeaderFormat, 932, Convert.ToBase64String(SubjectByteSjis, Base64FormattingOptions.None))
+                    Dim SubjectHeaderEncoded As String = String.Format(HeaderFormat, "Shift_JIS", Convert.ToBase64String(SubjectByteSjis, Base64FormattingOptions.None))
                     msg.Subject = SubjectHeaderEncoded
                 Else
                     msg.Subject = msg_sjis.GetString(SubjectByteSjis)

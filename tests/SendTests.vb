@@ -69,7 +69,7 @@ Public Class SendTests
             Assert.Null(Send(MainWindow("me@example.com"), "au", "件名&;00", "本文"))
 
             Dim message = smtp.Message()
-            Assert.Matches("(?m)^Subject: =\?932\?B\?", message)
+            Assert.Matches("(?m)^Subject: =\?Shift_JIS\?B\?", message)
             Assert.Equal(ShiftJis.GetBytes("件名").Concat({&HF6, &H49}), HeaderBytes(message, "Subject"))
         End Using
     End Sub
