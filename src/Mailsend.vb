@@ -277,24 +277,25 @@ Public Class Mailsend
                 Exit Sub
             End Try
             POPstream = POPclient.GetStream()
-            POPmsg = ReceiveData(POPstream)
-
-            'POP認証
-            'ユーザー送信、受信
-            SendData(POPstream, "USER " & PopUsr & vbCrLf)
-            POPmsg = ReceiveData(POPstream)
-            'パスワード送信、受信
             Try
+                POPmsg = ReceiveData(POPstream)
+
+                'POP認証
+                'ユーザー送信、受信
+                SendData(POPstream, "USER " & PopUsr & vbCrLf)
+                POPmsg = ReceiveData(POPstream)
+                'パスワード送信、受信
                 SendData(POPstream, "PASS " & PopPw & vbCrLf)
                 POPmsg = ReceiveData(POPstream)
+                SendData(POPstream, "STAT" & vbCrLf, System.Text.Encoding.ASCII)
+                POPmsg = ReceiveData(POPstream)
             Catch ex As Exception
+                POPclient.Close()
                 StatusBar1.Panels(0).Text = ComboBox1.Text + "へ送信できませんでした。"
                 MessageBox.Show("送信できませんでした。POPサーバのアカウントかパスワードが間違っています。", "エラー")
                 SendButton.Enabled = True
                 Exit Sub
             End Try
-            SendData(POPstream, "STAT" & vbCrLf, System.Text.Encoding.ASCII)
-            POPmsg = ReceiveData(POPstream)
             '切断
             SendData(POPstream, "QUIT" & vbCrLf, System.Text.Encoding.ASCII)
             POPclient.Close()
@@ -404,6 +405,8 @@ Public Class Mailsend
         'パラメータにより複数行を受信する
         Do
             readSize = stream.Read(buf, 0, buf.Length)
+            '行の途中で切断された時
+            If readSize = 0 Then Throw New IOException("Connection closed")
             mem.Write(buf, 0, readSize)
             msg = enc.GetString(mem.ToArray())
             If stream.DataAvailable = False Then

@@ -12,7 +12,10 @@ Public Class LoopbackServer
     Implements IDisposable
 
     Public ReadOnly Lines As New List(Of String)
-    Public RefusePassword As Boolean
+    ''' <summary>The POP command that is answered -ERR.</summary>
+    Public Refuse As String
+    ''' <summary>Sends only part of the first line, then closes the connection.</summary>
+    Public HangUp As Boolean
     Private ReadOnly Listener As TcpListener
     Private ReadOnly Closed As New ManualResetEvent(False)
     Private ReadOnly Latin1 As System.Text.Encoding = System.Text.Encoding.GetEncoding(28591)
@@ -39,9 +42,9 @@ Public Class LoopbackServer
                 writer.AutoFlush = True
                 writer.NewLine = vbCrLf
                 Dim pop = CType(Listener.LocalEndpoint, IPEndPoint).Port = 110
-                writer.WriteLine(If(pop, "+OK ready", "220 localhost ready"))
+                writer.Write(If(HangUp, "+OK", If(pop, "+OK ready", "220 localhost ready") & vbCrLf))
                 Dim inData = False
-                Do
+                Do Until HangUp
                     Dim line = reader.ReadLine()
                     If line Is Nothing Then Exit Do
                     SyncLock Lines
@@ -51,7 +54,7 @@ Public Class LoopbackServer
                     If inData Then
                         If line = "." Then inData = False : writer.WriteLine("250 queued")
                     ElseIf pop Then
-                        writer.WriteLine(If(verb = "PASS" AndAlso RefusePassword, "-ERR wrong password",
+                        writer.WriteLine(If(verb = Refuse, "-ERR refused",
                                          If(verb = "STAT", "+OK 0 0", "+OK")))
                     ElseIf verb = "EHLO" Then
                         writer.WriteLine("250-localhost")

@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Text
 Imports System.Text.RegularExpressions
+Imports System.Threading
 
 Public Class SendTests
     Inherits ProgramFolder
@@ -124,7 +125,7 @@ Public Class SendTests
     End Sub
 
     <Fact>
-    Public Sub PopBeforeSmtpLogsInFirstAndARefusedLoginSendsNothing()
+    Public Sub PopBeforeSmtpLogsInFirstAndARefusedOrBrokenLoginSendsNothing()
         Dim pop = {"[POP]", "PopBeforeSmtp=yes", "PopAddr=127.0.0.1", "PopUsr=user", "PopPw=" & Convert.ToBase64String(Encoding.UTF8.GetBytes("secret"))}
         Using popServer As New LoopbackServer(110), smtp As New LoopbackServer(25)
             Assert.Null(Send(MainWindow("me@example.com", pop), "pc", "件名", "本文"))
@@ -133,9 +134,24 @@ Public Class SendTests
         End Using
         PCmail.My.Forms.Mailsend = Nothing
 
-        Using popServer As New LoopbackServer(110) With {.RefusePassword = True}, smtp As New LoopbackServer(25)
-            Assert.Equal("送信できませんでした。POPサーバのアカウントかパスワードが間違っています。",
-                         Send(MainWindow("me@example.com", pop), "pc", "件名", "本文"))
+        For Each refused In {"USER", "PASS"}
+            Using popServer As New LoopbackServer(110) With {.Refuse = refused}, smtp As New LoopbackServer(25)
+                Dim form = MainWindow("me@example.com", pop)
+                Assert.Equal("送信できませんでした。POPサーバのアカウントかパスワードが間違っています。", Send(form, "pc", "件名", "本文"))
+                Assert.True(form.SendButton.Enabled)
+                Assert.Empty(smtp.Lines)
+            End Using
+            PCmail.My.Forms.Mailsend = Nothing
+        Next
+
+        Using popServer As New LoopbackServer(110) With {.HangUp = True}, smtp As New LoopbackServer(25)
+            Dim form = MainWindow("me@example.com", pop)
+            Dim text As String = Nothing
+            Dim sending As New Thread(Sub() text = Send(form, "pc", "件名", "本文")) With {.IsBackground = True}
+            sending.Start()
+            Assert.True(sending.Join(10000), "the send did not end")
+            Assert.Equal("送信できませんでした。POPサーバのアカウントかパスワードが間違っています。", text)
+            Assert.True(form.SendButton.Enabled)
             Assert.Empty(smtp.Lines)
         End Using
     End Sub
