@@ -321,6 +321,7 @@ Public Class Address
           Dim Adr As String                                   '読み込んだアドレス
 
           Mailsend.ComboBox1.Items.Clear()                '一度初期化
+          ReDim Mailsend.user_data(AddrNum - 1, 1)
 
           i = 0
           While Not line Is Nothing

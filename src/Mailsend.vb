@@ -8,7 +8,7 @@ Imports System.IO
 Public Class Mailsend
 
     '汎用変数
-    Public user_data(99, 1) As String
+    Public user_data(,) As String
     Public Terminal As Integer
     Public MaxAddr As Integer
     Public FromAddr, ToAddr, ToUser, SmtpSrv, PopBeforeSmtp, PopSrv, PopUsr, PopPw, SmtpAuth, SmtpUsr, SmtpPw, Log As String
@@ -46,6 +46,7 @@ Public Class Mailsend
 
         '宛先一覧を作成
         ar = New StreamReader(CurDir & "\address.csv", System.Text.Encoding.Default)
+        ReDim user_data(File.ReadAllLines(CurDir & "\address.csv").Length - 1, 1)
         i = 0
         Do While ar.Peek <> -1
             Dim Outs() As String = Split(ar.ReadLine(), ",")
@@ -709,6 +710,7 @@ Public Class Mailsend
         ar = New StreamReader(CurDir & "\address.csv", System.Text.Encoding.Default)
         Line = ar.ReadLine
         ComboBox1.Items.Clear()
+        ReDim user_data(File.ReadAllLines(CurDir & "\address.csv").Length - 1, 1)
         Dim i As Integer = 0
         Do While Not Line Is Nothing
             Dim delimiter As String = Line.IndexOf(",")

@@ -15,6 +15,22 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub MoreThan100RecipientsStayAfterStartClearAndTheAddressBook()
+        WriteLines("address.csv", Enumerable.Range(1, 101).Select(Function(i) "u" & i & ",u" & i & "@example.com").ToArray())
+        Dim form = PCmail.My.Forms.Mailsend
+        form.ComboBox1.SelectedIndex = 100
+        Assert.Equal("u101@example.com", form.MailAddr.Text)
+
+        form.ClearButton.PerformClick()
+        form.ComboBox1.SelectedIndex = 100
+        Assert.Equal("u101@example.com", form.MailAddr.Text)
+
+        OpenFromMenu(Of PCmail.Address)(Function(window) window.MenuItem7).Button3.PerformClick()
+        form.ComboBox1.SelectedIndex = 100
+        Assert.Equal("u101@example.com", form.MailAddr.Text)
+    End Sub
+
+    <Fact>
     Public Sub HistoryChoiceIsWrittenAndShownAtTheNextStart()
         PCmail.My.Forms.Mailsend.Show()
         PCmail.My.Forms.Mailsend.RadioButton2.PerformClick()
