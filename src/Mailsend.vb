@@ -142,7 +142,14 @@ Public Class Mailsend
             StatusBar1.Panels(0).Text = ""
             Exit Sub
         Else
-            msg.From = New System.Net.Mail.MailAddress(FromAddr)
+            Try
+                msg.From = New System.Net.Mail.MailAddress(FromAddr)
+            Catch ex As FormatException
+                MessageBox.Show("自分のメールアドレスが間違っています！", "注意")
+                SendButton.Enabled = True
+                StatusBar1.Panels(0).Text = ""
+                Exit Sub
+            End Try
         End If
 
         '送信先チェック
@@ -152,7 +159,14 @@ Public Class Mailsend
             StatusBar1.Panels(0).Text = ""
             Exit Sub
         Else
-            msg.To.Add(New System.Net.Mail.MailAddress(ToAddr))
+            Try
+                msg.To.Add(New System.Net.Mail.MailAddress(ToAddr))
+            Catch ex As FormatException
+                MessageBox.Show("このメールアドレスは間違っているため使えません。", "注意")
+                SendButton.Enabled = True
+                StatusBar1.Panels(0).Text = ""
+                Exit Sub
+            End Try
         End If
 
         '本文チェック

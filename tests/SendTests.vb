@@ -10,9 +10,9 @@ Public Class SendTests
     Private Shared ReadOnly ShiftJis As Encoding = Encoding.GetEncoding(932)
 
     ''' <summary>The main window as the program makes it, with the address book's four carriers
-    ''' and an account whose SMTP server is this machine's loopback.</summary>
+    ''' and a mistyped address, and an account whose SMTP server is this machine's loopback.</summary>
     Private Function MainWindow(fromAddr As String, ParamArray more As String()) As PCmail.Mailsend
-        WriteLines("address.csv", "pc,pc@example.com", "au,a@ezweb.ne.jp", "docomo,d@docomo.ne.jp", "softbank,s@softbank.ne.jp")
+        WriteLines("address.csv", "pc,pc@example.com", "au,a@ezweb.ne.jp", "docomo,d@docomo.ne.jp", "softbank,s@softbank.ne.jp", "typo,t@@example.com")
         WriteLines("setting.ini", {"[Default]", "FromAddr=" & fromAddr, "SmtpAddr=127.0.0.1", "Log=no"}.Concat(more).ToArray())
         Dim form = PCmail.My.Forms.Mailsend
         form.Show()
@@ -115,9 +115,15 @@ Public Class SendTests
             Assert.True(form.SendButton.Enabled)
             PCmail.My.Forms.Mailsend = Nothing
 
+            form = MainWindow("me@@example.com")
+            Assert.Equal("自分のメールアドレスが間違っています！", Send(form, "pc", "件名", "本文"))
+            Assert.True(form.SendButton.Enabled)
+            PCmail.My.Forms.Mailsend = Nothing
+
             form = MainWindow("me@example.com")
             form.Body.Text = "本文"
             Assert.Equal("適切な「宛先名」を選択してください！", MessageBoxes.Answer(DialogResult.OK, Sub() form.SendButton.PerformClick()))
+            Assert.Equal("このメールアドレスは間違っているため使えません。", Send(form, "typo", "件名", "本文"))
             Assert.Equal("本文が空欄です！", Send(form, "pc", "件名", ""))
             Assert.True(form.SendButton.Enabled)
             Assert.Empty(smtp.Lines)
