@@ -130,6 +130,11 @@ Public Class Address
                MessageBox.Show(msg, "注意")
                Return
           End If
+          If UserText.Text.Contains(",") Then
+               Dim msg As String = "名前に「,」は使えません！"
+               MessageBox.Show(msg, "注意")
+               Return
+          End If
           If AddrText.Text = Nothing Then
                Dim msg As String = "メールアドレスを入力してください！"
                MessageBox.Show(msg, "注意")
