@@ -117,7 +117,7 @@ Public Class Mailsend
     End Sub
 
     '送信クリック
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendButton.Click
+    Private Sub SendButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendButton.Click
 
         Dim msg As New System.Net.Mail.MailMessage()  'MailMessage インスタンス
         Dim msg_sjis As System.Text.Encoding
