@@ -77,7 +77,7 @@ Public Class Address
                AddrListView.Columns.AddRange(column)          '列追加
 
                Dim WriteLine(1) As String          '出力する文字列
-               Dim Position As String                    '「,」の位置
+               Dim Position As Integer                   '「,」の位置
                Dim Name As String                             '読み込んだ名前
                Dim Adr As String                                   '読み込んだアドレス
 
@@ -321,7 +321,7 @@ Public Class Address
           '-----------------------------------------------------------------
           Dim fin2 As New StreamReader(CurDir + "\address.csv", System.Text.Encoding.Default)
           Dim line As String = fin2.ReadLine          '1行読み込み
-          Dim Position As String                    '「,」の位置
+          Dim Position As Integer                   '「,」の位置
           Dim Name As String                             '読み込んだ名前
           Dim Adr As String                                   '読み込んだアドレス
 

@@ -727,7 +727,7 @@ Public Class Mailsend
         ReDim user_data(File.ReadAllLines(CurDir & "\address.csv").Length - 1, 1)
         Dim i As Integer = 0
         Do While Not Line Is Nothing
-            Dim delimiter As String = Line.IndexOf(",")
+            Dim delimiter As Integer = Line.IndexOf(",")
             user = Line.Substring(0, delimiter)
             mail = Line.Substring(delimiter + 1)
             ComboBox1.Items.Add(user)
