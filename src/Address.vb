@@ -24,7 +24,7 @@ Public Class Address
 
      Sub New() ' Address のコンストラクタ
 
-          MyBase.new()
+          MyBase.New()
 
           '  この呼び出しは Windows フォーム デザイナで必要です。
           InitializeComponent()
