@@ -82,8 +82,6 @@ Public Class Account
             SmtpA = "no"
         End If
 
-        Dim retVal As Integer
-        Dim Ad_retVal As Integer
         Dim st As New System.Text.StringBuilder
 
         If System.Text.RegularExpressions.Regex.IsMatch(FromAddrBox.Text, ".+@.+") = False Then
@@ -96,44 +94,44 @@ Public Class Account
             Exit Sub
         End If
 
-        retVal = WritePrivateProfileString("Default", "FromAddr", FromAddrBox.Text, CurDir & "setting.ini")
-        retVal = WritePrivateProfileString("Default", "SmtpAddr", SmtpSrvBox.Text, CurDir & "setting.ini")
+        WritePrivateProfileString("Default", "FromAddr", FromAddrBox.Text, CurDir & "setting.ini")
+        WritePrivateProfileString("Default", "SmtpAddr", SmtpSrvBox.Text, CurDir & "setting.ini")
 
-        retVal = WritePrivateProfileString("POP", "PopBeforeSmtp", PopBS, CurDir & "setting.ini")
-        retVal = WritePrivateProfileString("POP", "PopAddr", PopSrvBox.Text, CurDir & "setting.ini")
-        retVal = WritePrivateProfileString("POP", "PopUsr", PopUsrBox.Text, CurDir & "setting.ini")
+        WritePrivateProfileString("POP", "PopBeforeSmtp", PopBS, CurDir & "setting.ini")
+        WritePrivateProfileString("POP", "PopAddr", PopSrvBox.Text, CurDir & "setting.ini")
+        WritePrivateProfileString("POP", "PopUsr", PopUsrBox.Text, CurDir & "setting.ini")
 
         Dim bPopPw As Byte() = System.Text.Encoding.UTF8.GetBytes(PopPwBox.Text)
         PopPw = System.Convert.ToBase64String(bPopPw)
-        retVal = WritePrivateProfileString("POP", "PopPw", PopPw, CurDir & "setting.ini")
+        WritePrivateProfileString("POP", "PopPw", PopPw, CurDir & "setting.ini")
 
-        retVal = WritePrivateProfileString("SMTP", "SmtpAuth", SmtpA, CurDir & "setting.ini")
-        retVal = WritePrivateProfileString("SMTP", "SmtpUsr", SmtpUsrBox.Text, CurDir & "setting.ini")
+        WritePrivateProfileString("SMTP", "SmtpAuth", SmtpA, CurDir & "setting.ini")
+        WritePrivateProfileString("SMTP", "SmtpUsr", SmtpUsrBox.Text, CurDir & "setting.ini")
 
         Dim bSmtpPw As Byte() = System.Text.Encoding.UTF8.GetBytes(SmtpPwBox.Text)
         SmtpPw = System.Convert.ToBase64String(bSmtpPw)
-        retVal = WritePrivateProfileString("SMTP", "SmtpPw", SmtpPw, CurDir & "setting.ini")
+        WritePrivateProfileString("SMTP", "SmtpPw", SmtpPw, CurDir & "setting.ini")
 
         'mailsend.vbに設定の反映
         st.Capacity = 256
-        Ad_retVal = GetPrivateProfileString("Default", "FromAddr", "", st, st.Capacity, CurDir & "setting.ini")
+        GetPrivateProfileString("Default", "FromAddr", "", st, st.Capacity, CurDir & "setting.ini")
         PCmail.Mailsend.FromAddr = st.ToString
-        Ad_retVal = GetPrivateProfileString("Default", "SmtpAddr", "", st, st.Capacity, CurDir & "setting.ini")
+        GetPrivateProfileString("Default", "SmtpAddr", "", st, st.Capacity, CurDir & "setting.ini")
         PCmail.Mailsend.SmtpSrv = st.ToString
-        Ad_retVal = GetPrivateProfileString("POP", "PopBeforeSmtp", "", st, st.Capacity, CurDir & "setting.ini")
+        GetPrivateProfileString("POP", "PopBeforeSmtp", "", st, st.Capacity, CurDir & "setting.ini")
         PCmail.Mailsend.PopBeforeSmtp = st.ToString
-        Ad_retVal = GetPrivateProfileString("POP", "PopAddr", "", st, st.Capacity, CurDir & "setting.ini")
+        GetPrivateProfileString("POP", "PopAddr", "", st, st.Capacity, CurDir & "setting.ini")
         PCmail.Mailsend.PopSrv = st.ToString
-        Ad_retVal = GetPrivateProfileString("POP", "PopUsr", "", st, st.Capacity, CurDir & "setting.ini")
+        GetPrivateProfileString("POP", "PopUsr", "", st, st.Capacity, CurDir & "setting.ini")
         PCmail.Mailsend.PopUsr = st.ToString
-        Ad_retVal = GetPrivateProfileString("POP", "PopPw", "", st, st.Capacity, CurDir & "setting.ini")
+        GetPrivateProfileString("POP", "PopPw", "", st, st.Capacity, CurDir & "setting.ini")
         Dim bPP As Byte() = System.Convert.FromBase64String(st.ToString)
         PCmail.Mailsend.PopPw = System.Text.Encoding.UTF8.GetString(bPP)
-        Ad_retVal = GetPrivateProfileString("SMTP", "SmtpAuth", "", st, st.Capacity, CurDir & "setting.ini")
+        GetPrivateProfileString("SMTP", "SmtpAuth", "", st, st.Capacity, CurDir & "setting.ini")
         PCmail.Mailsend.SmtpAuth = st.ToString
-        Ad_retVal = GetPrivateProfileString("SMTP", "SmtpUsr", "", st, st.Capacity, CurDir & "setting.ini")
+        GetPrivateProfileString("SMTP", "SmtpUsr", "", st, st.Capacity, CurDir & "setting.ini")
         PCmail.Mailsend.SmtpUsr = st.ToString
-        Ad_retVal = GetPrivateProfileString("SMTP", "SmtpPw", "", st, st.Capacity, CurDir & "setting.ini")
+        GetPrivateProfileString("SMTP", "SmtpPw", "", st, st.Capacity, CurDir & "setting.ini")
         Dim bSP As Byte() = System.Convert.FromBase64String(st.ToString)
         PCmail.Mailsend.SmtpPw = System.Text.Encoding.UTF8.GetString(bSP)
 
