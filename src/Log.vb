@@ -24,7 +24,7 @@ Public Class Log
             Dim i As Integer
 
             'その他のログ格納用変数
-            Dim tmpstr() As String = New String(1) {}
+            Dim tmpstr(1) As String
             Dim decrep As String
 
             'ログ読み込み用の一時変数
@@ -88,7 +88,7 @@ Public Class Log
             sr.Close()
 
             'sendlog.txtから文字列分割・格納
-            For j As Integer = 0 To (logNum - 1) Step 1
+            For j As Integer = 0 To logNum - 1
 
                 'ログを分割して格納
                 lineconv = Split(logData(j), ",")   'ファイルから一行読み込み・カンマ区切りで区切り
@@ -208,7 +208,7 @@ Public Class Log
                 j = 0
 
                 '配列を上につめる
-                For k As Integer = 0 To logNum - 1 Step 1
+                For k As Integer = 0 To logNum - 1
 
 
                     If Not (k = i) Then
@@ -219,7 +219,7 @@ Public Class Log
 
                 ReDim Preserve logData(logNum - 2)
 
-                For k As Integer = 0 To logNum - 2 Step 1
+                For k As Integer = 0 To logNum - 2
 
                     logData(k) = relogData(k)
 
@@ -229,7 +229,7 @@ Public Class Log
                 'ログファイルに書き込み
                 Dim sw As StreamWriter = New StreamWriter(Mailsend.CurDir & "\sendlog.txt", False, Encoding.Default)
 
-                For cnt As Integer = 0 To logNum - 2 Step 1
+                For cnt As Integer = 0 To logNum - 2
                     ' Written in reverse to restore the file's oldest-first order. With logData
                     ' C,A (logNum still 3), cnt 0 writes A, then cnt 1 writes C.
                     sw.WriteLine(logData(logNum - 2 - cnt))
